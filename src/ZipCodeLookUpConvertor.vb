@@ -28,6 +28,9 @@ Public Class ZipCodeLookUpConvertor
     End Function
     Public Overridable Sub LoadCollectionIntoDataset(ByVal thisDataset As Datasets.ZipCodeLookUpDataset, ByVal entity As ZipCodeLookUpDatasetEntity)
         Me.Entity = entity
+        For Each countyItem As County In entity.CountyList
+            LoadZipcodeList(countyItem.ZipcodeList, countyItem.ZipcodeDeletedList, thisDataset.Zipcode)
+        Next
     End Sub
     Private Sub LoadCounty(ByVal tableCounty As Datasets.ZipCodeLookUpDataset.CountyDataTable)
 
