@@ -48,10 +48,6 @@ Public Class LoginDataset
                 "LocalAgencyName", GetType(String))
         End Sub
 
-        Public Sub AddStaffClinicsRow(ByVal row As StaffClinicsRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class StaffClinicsRow
@@ -163,10 +159,6 @@ Public Class LoginDataset
                 "Name", GetType(String))
         End Sub
 
-        Public Sub AddStaffRolesRow(ByVal row As StaffRolesRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class StaffRolesRow
@@ -255,10 +247,6 @@ Public Class LoginDataset
                 "ClinicDeleteTodayIn", GetType(Boolean), _
                 "ClinicViewIn", GetType(Boolean), _
                 "ClinicExecuteIn", GetType(Boolean))
-        End Sub
-
-        Public Sub AddStaffRoleUNitPermissionsRow(ByVal row As StaffRoleUNitPermissionsRow)
-            Me.Rows.Add(row)
         End Sub
 
     End Class

@@ -155,10 +155,6 @@ Public Class SecurityDataset
                 "UserID", GetType(String))
         End Sub
 
-        Public Sub AddSecurityUserRow(ByVal row As SecurityUserRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class SecurityUserRow
@@ -760,10 +756,6 @@ Public Class SecurityDataset
                 "ParameterValue", GetType(String), _
                 "InsertStfpID", GetType(Guid), _
                 "InsertDt", GetType(Date))
-        End Sub
-
-        Public Sub AddSecurityUnitRow(ByVal row As SecurityUnitRow)
-            Me.Rows.Add(row)
         End Sub
 
     End Class

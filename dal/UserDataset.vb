@@ -667,10 +667,6 @@ Public Class UserDataset
                 "StfP_ID", GetType(Guid))
         End Sub
 
-        Public Sub AddUserClinicsRow(ByVal row As UserClinicsRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class UserClinicsRow
@@ -1191,10 +1187,6 @@ Public Class UserDataset
                 "Name", GetType(String))
         End Sub
 
-        Public Sub AddAvailableRoleRow(ByVal row As AvailableRoleRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class AvailableRoleRow
@@ -1236,10 +1228,6 @@ Public Class UserDataset
                 "Role_ID", GetType(Guid), _
                 "Unit_ID", GetType(Guid), _
                 "BusinessServiceCd", GetType(String))
-        End Sub
-
-        Public Sub AddAvailableRoleUnitRow(ByVal row As AvailableRoleUnitRow)
-            Me.Rows.Add(row)
         End Sub
 
     End Class

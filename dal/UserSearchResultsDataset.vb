@@ -31,10 +31,6 @@ Public Class UserSearchResultsDataset
                 "LocalAgencies", GetType(String))
         End Sub
 
-        Public Sub AddStaffPersonSearchResultRow(ByVal row As StaffPersonSearchResultRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class StaffPersonSearchResultRow
