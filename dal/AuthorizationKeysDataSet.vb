@@ -27,10 +27,6 @@ Public Class AuthorizationKeysDataSet
                 "AuthorizationKey", GetType(String))
         End Sub
 
-        Public Sub AddAuthorizationKeysRow(ByVal row As AuthorizationKeysRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class AuthorizationKeysRow

@@ -29,10 +29,6 @@ Public Class BatchLogResultDataset
                 "GroupId", GetType(Guid))
         End Sub
 
-        Public Sub AddBatchLogResultRow(ByVal row As BatchLogResultRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class BatchLogResultRow

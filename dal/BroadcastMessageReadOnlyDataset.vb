@@ -27,10 +27,6 @@ Public Class BroadcastMessageReadOnlyDataset
                 "EndDtTm", GetType(DateTimeOffset))
         End Sub
 
-        Public Sub AddBroadcastMessageReadOnlyRow(ByVal row As BroadcastMessageReadOnlyRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class BroadcastMessageReadOnlyRow

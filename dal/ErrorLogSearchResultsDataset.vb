@@ -37,10 +37,6 @@ Public Class ErrorLogSearchResultsDataset
                 "DBSource", GetType(String))
         End Sub
 
-        Public Sub AddSearchErrorLogsRow(ByVal row As SearchErrorLogsRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class SearchErrorLogsRow

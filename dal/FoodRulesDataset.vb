@@ -553,10 +553,6 @@ Public Class FoodRulesDataset
                 "CategoryNr", GetType(Byte))
         End Sub
 
-        Public Sub AddProductCategoryRow(ByVal row As ProductCategoryRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class ProductCategoryRow

@@ -28,10 +28,6 @@ Public Class MessagesReadOnlyDataset
                 "PostedDate", GetType(String))
         End Sub
 
-        Public Sub AddMessageReadOnlyRow(ByVal row As MessageReadOnlyRow)
-            Me.Rows.Add(row)
-        End Sub
-
     End Class
 
     Public Class MessageReadOnlyRow
