@@ -22,7 +22,7 @@ Public Class EBTMessageLogConvertor
     ''' <param name="objectCollection"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Overridable Function LoadEntityIntoCollection(ByVal objectCollection As System.Data.Objects.ObjectQuery(Of TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogEntity)) _
+    Public Overridable Function LoadEntityIntoCollection(ByVal objectCollection As System.Data.Entity.Core.Objects.ObjectQuery(Of TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogEntity)) _
     As EBTMessageLogDatasetEntity
 
         ' A fresh container on every load, so the container from a previous call is no longer
@@ -31,7 +31,7 @@ Public Class EBTMessageLogConvertor
 
         ' The query is deferred. AddRange enumerates it, so the database read and the per-row
         ' copy happen on that line.
-        Dim EBTMessageLogList As IEnumerable(Of EBTMessageLog) = From c In objectCollection _
+        Dim EBTMessageLogList As IEnumerable(Of EBTMessageLog) = From c In objectCollection.AsEnumerable _
                                              Select CopyEBTMessageLog(c)
 
         _entity.EBTMessageLogList.AddRange(EBTMessageLogList)
@@ -69,7 +69,7 @@ Public Class EBTMessageLogConvertor
 
     End Function
 
-    Private Sub LoadEBTMessageLogResponse(ByVal entityCollection As System.Data.Objects.DataClasses.EntityCollection(Of TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity), _
+    Private Sub LoadEBTMessageLogResponse(ByVal entityCollection As System.Data.Entity.Core.Objects.DataClasses.EntityCollection(Of TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity), _
                                           ByVal EBTMessageLogResponseList As ServiceList(Of EBTMessageLogResponse))
 
         Dim EBTMessageLogResponseListt As IEnumerable(Of EBTMessageLogResponse) = From d In entityCollection _
@@ -148,7 +148,7 @@ Public Class EBTMessageLogConvertor
 
                     ' The set name and key property must match the model's container, set and
                     ' key names.
-                    entityKey = New System.Data.EntityKey("WICEntities.EBTMessageLogEntities", "ID", object1.ID)
+                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogEntities", "ID", object1.ID)
 
                     ' TryGetObjectByKey looks in the context and then the store. A "new" item
                     ' whose ID already exists is therefore updated, not inserted twice.
@@ -179,7 +179,7 @@ Public Class EBTMessageLogConvertor
 
                     Dim entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogEntity = Nothing
 
-                    entityKey = New System.Data.EntityKey("WICEntities.EBTMessageLogEntities", "ID", object1.ID)
+                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogEntities", "ID", object1.ID)
 
                     If context.TryGetObjectByKey(entityKey, entity) Then
 
@@ -225,7 +225,7 @@ Public Class EBTMessageLogConvertor
             Dim entityKey As EntityKey = Nothing
             Dim entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogEntity = Nothing
 
-            entityKey = New System.Data.EntityKey("WICEntities.EBTMessageLogEntities", "ID", object1.ID)
+            entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogEntities", "ID", object1.ID)
 
             If context.TryGetObjectByKey(entityKey, entity) Then
                 context.DeleteObject(entity)
@@ -246,7 +246,7 @@ Public Class EBTMessageLogConvertor
 
                     Dim entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity = Nothing
 
-                    entityKey = New System.Data.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", object1.ID)
+                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", object1.ID)
 
                     If context.TryGetObjectByKey(entityKey, entity) Then
 
@@ -280,7 +280,7 @@ Public Class EBTMessageLogConvertor
 
                     Dim entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity = Nothing
 
-                    entityKey = New System.Data.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", object1.ID)
+                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", object1.ID)
 
                     If context.TryGetObjectByKey(entityKey, entity) Then
 
@@ -334,7 +334,7 @@ Public Class EBTMessageLogConvertor
 
             Dim entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity = Nothing
 
-            entityKey = New System.Data.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", object1.ID)
+            entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", object1.ID)
 
             If context.TryGetObjectByKey(entityKey, entity) Then
                 context.DeleteObject(entity)

@@ -12,7 +12,7 @@ Public Class EBTMessageLogReadOnlyConvertor
     ''' the log entity with the same ID is looked up in logCollection so that its responses can be
     ''' copied too.
     ''' </summary>
-    Public Overridable Function LoadEntityIntoCollection(ByVal objectCollection As System.Data.Objects.ObjectQuery(Of Datasets.vw_GetSAEBTMessageLogs), ByVal logCollection As System.Data.Objects.ObjectQuery(Of Datasets.EBTMessageLogEntity)) As EBTMessageLogReadOnlyDatasetEntity
+    Public Overridable Function LoadEntityIntoCollection(ByVal objectCollection As System.Data.Entity.Core.Objects.ObjectQuery(Of Datasets.vw_GetSAEBTMessageLogs), ByVal logCollection As System.Data.Entity.Core.Objects.ObjectQuery(Of Datasets.EBTMessageLogEntity)) As EBTMessageLogReadOnlyDatasetEntity
         _entity = New EBTMessageLogReadOnlyDatasetEntity
         ' AsEnumerable makes the Select run in memory, because LINQ to Entities cannot translate a
         ' call to a private method. The view query itself runs when AddRange enumerates it.
@@ -25,7 +25,7 @@ Public Class EBTMessageLogReadOnlyConvertor
     ''' <summary>
     ''' Same as the other overload, but the response lists of the copied logs stay empty.
     ''' </summary>
-    Public Overridable Function LoadEntityIntoCollection(ByVal objectCollection As System.Data.Objects.ObjectQuery(Of Datasets.vw_GetSAEBTMessageLogs)) As EBTMessageLogReadOnlyDatasetEntity
+    Public Overridable Function LoadEntityIntoCollection(ByVal objectCollection As System.Data.Entity.Core.Objects.ObjectQuery(Of Datasets.vw_GetSAEBTMessageLogs)) As EBTMessageLogReadOnlyDatasetEntity
 
         _entity = New EBTMessageLogReadOnlyDatasetEntity
         Dim c = From o In objectCollection.AsEnumerable _
@@ -59,7 +59,7 @@ Public Class EBTMessageLogReadOnlyConvertor
         Return obj
     End Function
 
-    Private Function CopyEBTMessageLog(ByVal entity As Datasets.vw_GetSAEBTMessageLogs, logCollection As System.Data.Objects.ObjectQuery(Of Datasets.EBTMessageLogEntity)) As EBTMessageLogReadOnly
+    Private Function CopyEBTMessageLog(ByVal entity As Datasets.vw_GetSAEBTMessageLogs, logCollection As System.Data.Entity.Core.Objects.ObjectQuery(Of Datasets.EBTMessageLogEntity)) As EBTMessageLogReadOnly
         Dim obj As EBTMessageLogReadOnly
         obj = New EBTMessageLogReadOnly()
         obj.ID = entity.ID
@@ -76,7 +76,7 @@ Public Class EBTMessageLogReadOnlyConvertor
         obj.DispositionCd = entity.DispositionCd
         obj.EMLR_ID = entity.EMLR_ID
 
-        Dim eblLogResCol = New Dictionary(Of System.Guid, System.Data.Objects.DataClasses.EntityCollection(Of Datasets.EBTMessageLogResponseEntity))
+        Dim eblLogResCol = New Dictionary(Of System.Guid, System.Data.Entity.Core.Objects.DataClasses.EntityCollection(Of Datasets.EBTMessageLogResponseEntity))
         If Not eblLogResCol.ContainsKey(entity.ID) Then
             ' This is a query against logCollection, so it runs once for each view row.
             Dim theEntity = (From theEML In logCollection Where theEML.ID = obj.ID).FirstOrDefault
@@ -88,7 +88,7 @@ Public Class EBTMessageLogReadOnlyConvertor
         Return obj
     End Function
 
-    Private Sub LoadEBTMessageLogResponse(ByVal entityCollection As System.Data.Objects.DataClasses.EntityCollection(Of Datasets.EBTMessageLogResponseEntity), ByVal EBTMessageLogResponseList As TALMEBEX.Services.Base.BusinessObjects.ServiceList(Of EBTMessageLogResponse))
+    Private Sub LoadEBTMessageLogResponse(ByVal entityCollection As System.Data.Entity.Core.Objects.DataClasses.EntityCollection(Of Datasets.EBTMessageLogResponseEntity), ByVal EBTMessageLogResponseList As TALMEBEX.Services.Base.BusinessObjects.ServiceList(Of EBTMessageLogResponse))
         Dim c = From r In entityCollection.AsEnumerable _
                 Select CopyEbtMessageLogResponse(r)
         EBTMessageLogResponseList.AddRange(c)

@@ -11,7 +11,7 @@ Public Class EBTMessageTypesReadOnlyConvertor
     ''' The whole ObjectSet is enumerated with no filter or ordering. Rows of any Status are
     ''' returned, and DisplaySeqNr is not applied.
     ''' </summary>
-    Public Overridable Function LoadEntityIntoCollection(ByVal objectCollection As System.Data.Objects.ObjectSet(Of Datasets.EBTMessageTypeCode)) As EBTMessageTypeReadOnlyDatasetEntity
+    Public Overridable Function LoadEntityIntoCollection(ByVal objectCollection As System.Data.Entity.Core.Objects.ObjectSet(Of Datasets.EBTMessageTypeCode)) As EBTMessageTypeReadOnlyDatasetEntity
 
         _entity = New EBTMessageTypeReadOnlyDatasetEntity
         Dim c = From o In objectCollection.AsEnumerable _

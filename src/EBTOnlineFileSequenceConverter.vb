@@ -8,7 +8,7 @@ Public Class EBTOnlineFileSequenceConverter
 
     Private _entity As EBTOnlineFileSequenceEntity
 
-    Public Overridable Function LoadEntityIntoCollection(ByVal objectCollection As System.Data.Objects.ObjectSet(Of Datasets.EBTOnlineFileSequence)) As EBTOnlineFileSequenceEntity
+    Public Overridable Function LoadEntityIntoCollection(ByVal objectCollection As System.Data.Entity.Core.Objects.ObjectSet(Of Datasets.EBTOnlineFileSequence)) As EBTOnlineFileSequenceEntity
 
         _entity = New EBTOnlineFileSequenceEntity
         Dim c = From o In objectCollection.AsEnumerable _
@@ -56,7 +56,7 @@ Public Class EBTOnlineFileSequenceConverter
             ' object twice does not insert a duplicate key.
             If obj.isNew = True Then
                 Dim row As Datasets.EBTOnlineFileSequence = Nothing
-                Dim key = New System.Data.EntityKey("WICEntities.EBTOnlineFileSequences", "ID", obj.ID)
+                Dim key = New System.Data.Entity.Core.EntityKey("WICEntities.EBTOnlineFileSequences", "ID", obj.ID)
                 If context.TryGetObjectByKey(key, row) Then
                     'row exists so update it with the current object
                     UpdateEBTOnlineFileSequence(row, obj)
@@ -72,9 +72,9 @@ Public Class EBTOnlineFileSequenceConverter
 
             ElseIf obj.isChanged = True Then
                 'For update
-                Dim key = New System.Data.EntityKey("WICEntities.EBTOnlineFileSequences", "ID", obj.ID)
+                Dim key = New System.Data.Entity.Core.EntityKey("WICEntities.EBTOnlineFileSequences", "ID", obj.ID)
                 Dim row = context.EBTOnlineFileSequences.First
-                Dim test = System.Data.Objects.ObjectContext.GetObjectType(row.GetType)
+                Dim test = System.Data.Entity.Core.Objects.ObjectContext.GetObjectType(row.GetType)
 
                 ' On success row is replaced with the tracked entity. A changed object with no
                 ' matching row is skipped and nothing is added.
@@ -120,7 +120,7 @@ Public Class EBTOnlineFileSequenceConverter
     Private Sub DeleteEBTOnlineFileSequence(ByVal EBTOnlineFileSequenceList As Base.BusinessObjects.ServiceList(Of EBTOnlineFileSequence), ByVal context As Datasets.WICEntities)
         For Each obj In EBTOnlineFileSequenceList
             Dim row As Object = Nothing
-            Dim key = New System.Data.EntityKey("WICEntities.EBTOnlineFileSequences", "ID", obj.ID)
+            Dim key = New System.Data.Entity.Core.EntityKey("WICEntities.EBTOnlineFileSequences", "ID", obj.ID)
             If context.TryGetObjectByKey(key, row) Then
                 context.DeleteObject(row)
             End If
