@@ -10,12 +10,18 @@ Public Class SynchLogResultDataset
         Me.Tables.Add(New SynchLogResultDataTable())
         Me.Tables.Add(New SynchronizationLogDetailDataTable())
         Me.Tables.Add(New OpenClinicDataTable())
-        Me.Relations.Add("SynchLogResult_SynchronizationLogDetail", Me.SynchLogResult.Columns("LS_ID"), Me.Tables("SynchronizationLogDetail").Columns("LS_ID"), createConstraints:=False)
+        Me.Relations.Add("SynchLogResult_SynchronizationLogDetail", Me.SynchLogResult.Columns("LS_ID"), Me.SynchronizationLogDetail.Columns("LS_ID"), createConstraints:=False)
     End Sub
 
     Public ReadOnly Property SynchLogResult() As SynchLogResultDataTable
         Get
             Return CType(Me.Tables("SynchLogResult"), SynchLogResultDataTable)
+        End Get
+    End Property
+
+    Public ReadOnly Property SynchronizationLogDetail() As SynchronizationLogDetailDataTable
+        Get
+            Return CType(Me.Tables("SynchronizationLogDetail"), SynchronizationLogDetailDataTable)
         End Get
     End Property
 

@@ -8,7 +8,7 @@ Public Class SynchLogConvertorTests
         Dim n As Object = DBNull.Value
         ds.SynchLogResult.Rows.Add(lsID, Guid.NewGuid(), 1S, 5, d, 10, d, 20, "U", 2, "S", sgID, d)
         ds.SynchLogResult.Rows.Add(n, n, 2S, n, n, n, n, n, n, 0, "F", sgID, n)
-        Dim detail As DataTable = ds.Tables("SynchronizationLogDetail")
+        Dim detail As DataTable = ds.SynchronizationLogDetail
         detail.Rows.Add(lsID, "M", d, "I")
         detail.Rows.Add(lsID, n, n, n)
         detail.Rows.Add(Guid.NewGuid(), "Other", d, "I")
