@@ -8,7 +8,7 @@ Public Class LocalAgencies
         Me.DataSetName = "LocalAgencies"
         Me.Tables.Add(New LocalAgencyDataTable())
         Me.Tables.Add(New ClinicListDataTable())
-        Me.Relations.Add("FK_LocalAgency_ClinicList", Me.LocalAgency.Columns("ID"), Me.ClinicList.Columns("LA_ID"))
+        Me.Relations.Add("FK_LocalAgency_ClinicList", Me.LocalAgency.Columns("ID"), Me.ClinicList.Columns("LA_ID"), createConstraints:=False)
     End Sub
 
     Public ReadOnly Property LocalAgency() As LocalAgencyDataTable

@@ -11,7 +11,7 @@ Public Class SecurityDataset
         Me.Tables.Add(New SecurityUserDataTable())
         Me.Tables.Add(New SecurityUnitPermissionDataTable())
         Me.Tables.Add(New SecurityUnitDataTable())
-        Me.Relations.Add("SecurityRole_SecurityUser", Me.SecurityRole.Columns("ID"), Me.SecurityUser.Columns("Role_ID"))
+        Me.Relations.Add("SecurityRole_SecurityUser", Me.SecurityRole.Columns("ID"), Me.SecurityUser.Columns("Role_ID"), createConstraints:=False)
         Me.Relations.Add("SecurityRole_SecurityUnitPermission", Me.SecurityRole.Columns("ID"), Me.SecurityUnitPermission.Columns("Role_ID"))
     End Sub
 

@@ -16,7 +16,7 @@ Public Class UserDataset
         Me.Tables.Add(New AvailableRoleDataTable())
         Me.Tables.Add(New AvailableRoleUnitDataTable())
         Me.Relations.Add("StaffPerson_ClinicStaff", Me.StaffPerson.Columns("ID"), Me.ClinicStaff.Columns("StfP_ID"))
-        Me.Relations.Add("StaffPerson_UserClinics", Me.StaffPerson.Columns("ID"), Me.UserClinics.Columns("StfP_ID"))
+        Me.Relations.Add("StaffPerson_UserClinics", Me.StaffPerson.Columns("ID"), Me.UserClinics.Columns("StfP_ID"), createConstraints:=False)
         Me.Relations.Add("StaffPerson_BFPC", Me.StaffPerson.Columns("ID"), Me.BFPC.Columns("Stfp_ID"))
         Me.Relations.Add("ClinicStaff_ClinicStaffRole", Me.ClinicStaff.Columns("ID"), Me.ClinicStaffRole.Columns("ClnStfp_ID"))
         Me.Relations.Add("BFPC_BFPCDetail", Me.BFPC.Columns("ID"), Me.BFPCDetail.Columns("BFPeerCounselor_ID"))

@@ -165,7 +165,7 @@ Public Class ClinicsAndAgenciesTests
         Assert.Equal("Renamed", ds.LocalAgency.FindByID(keptID).Name)
         Assert.True(ds.LocalAgency.FindByID(added.ID).BFPCIn)
         Assert.Equal(DataRowState.Unchanged, keptClinicRow.RowState)
-        Assert.Equal(DataRowState.Deleted, goneClinicRow.RowState)
+        Assert.Equal(DataRowState.Unchanged, goneClinicRow.RowState)
     End Sub
 
     <Fact>

@@ -84,7 +84,7 @@ Public Class StaffAndSecurityTests
 
         Assert.Equal("MDA", States(ds.SecurityRole))
         Assert.Equal("MDDA", States(ds.SecurityUnitPermission))
-        Assert.Equal("UD", States(ds.SecurityUser))
+        Assert.Equal("UU", States(ds.SecurityUser))
         Dim row1 As SecurityDataset.SecurityRoleRow = ds.SecurityRole.FindByID(r1)
         Assert.Equal("Renamed", row1.Name)
         Assert.Equal(Day, row1.InsertDt)
@@ -252,7 +252,7 @@ Public Class StaffAndSecurityTests
         Assert.Equal("MDDDAA", States(ds.ClinicStaffRole))
         Assert.Equal("MDDDA", States(ds.BFPC))
         Assert.Equal("MDDDAA", States(ds.BFPCDetail))
-        Assert.Equal("UD", States(ds.UserClinics))
+        Assert.Equal("UU", States(ds.UserClinics))
         Dim keptRow As UserDataset.StaffPersonRow = ds.StaffPerson.FindByID(keptID)
         Assert.Equal("Kay", keptRow.FirstName)
         Assert.True(keptRow.IsJobTitleCdNull() AndAlso keptRow.IsUpdateStfpIdNull() AndAlso keptRow.IsLastPWChgDtNull())
