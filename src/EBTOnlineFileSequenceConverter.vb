@@ -115,9 +115,10 @@ Public Class EBTOnlineFileSequenceConverter
 
     ''' <summary>
     ''' Deletes every listed ID that has a row in the context or the store. IDs with no row are
-    ''' skipped.
+    ''' skipped, and a list that is Nothing deletes nothing.
     ''' </summary>
     Private Sub DeleteEBTOnlineFileSequence(ByVal EBTOnlineFileSequenceList As Base.BusinessObjects.ServiceList(Of EBTOnlineFileSequence), ByVal context As Datasets.WICEntities)
+        If EBTOnlineFileSequenceList Is Nothing Then Return
         For Each obj In EBTOnlineFileSequenceList
             Dim row As Object = Nothing
             Dim key = New System.Data.Entity.Core.EntityKey("WICEntities.EBTOnlineFileSequences", "ID", obj.ID)

@@ -168,6 +168,15 @@ Public Class WICEntitiesConvertorTests
         Dim addedBack As BO.EBTOnlineFileSequence = back.EBTOnlineFileSequenceList.Find(Function(s) s.ID = added.ID)
         Assert.Equal("NEW", addedBack.BatchCd)
         Assert.True(addedBack.InsertDt >= before)
+
+        ' A request deserialized without the deleted list, as this convertor's callers send it.
+        back.EBTOnlineFileSequenceDeletedList = Nothing
+        keptBack.isChanged = True
+        keptBack.NextID = 5
+        Dim again As WICEntities = Reopen(seed)
+        convertor.LoadCollectionIntoEntity(again, back)
+        again.SaveChanges()
+        Assert.Equal(5, Reopen(seed).EBTOnlineFileSequences.First(Function(s) s.ID = keptID).NextID)
     End Sub
 
 End Class
