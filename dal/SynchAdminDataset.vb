@@ -52,9 +52,6 @@ Public Class SynchAdminDataset
                 "Status", GetType(String), _
                 "GroupID", GetType(Short), _
                 "FFClinicID", GetType(Integer))
-            ' The database numbers the groups: the convertor reads GroupID but never writes it.
-            Me.Columns("GroupID").AutoIncrement = True
-            Me.Columns("GroupID").AutoIncrementSeed = 1
             Me.KeyOnID()
         End Sub
 

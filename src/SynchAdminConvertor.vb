@@ -97,6 +97,7 @@ Public Class SynchAdminConvertor
             row.InsertDt = obj.InsertDt
         End If
         row.Status = obj.Status
+        row.GroupID = obj.GroupID
         If obj.FFClinicID.HasValue Then
             row.FFClinicID = obj.FFClinicID
         Else

@@ -73,6 +73,7 @@ Public Class SynchAdminConvertorTests
 
         g1.isChanged = True
         g1.Status = "B"
+        g1.GroupID = 11S
         la.isChanged = True
         ia1.isChanged = True
         ia1.ResetKeys = Nothing
@@ -93,6 +94,7 @@ Public Class SynchAdminConvertorTests
         Assert.All({"G3", "LN", "IN", "CN"}, Sub(n) Assert.Equal(DataRowState.Added, Me.StateOf(ds, n)))
         Assert.All({"G2", "LC", "IC1", "CC", "LB", "IB1", "IA2", "CB"}, Sub(n) Assert.Equal(DataRowState.Deleted, Me.StateOf(ds, n)))
         Assert.Equal("B", ds.SyncGroup.FindByID(Me.ID("G1")).Status)
+        Assert.Equal(11S, ds.SyncGroup.FindByID(Me.ID("G1")).GroupID)
         Assert.True(ds.LaptopInitialization.FindByID(Me.ID("IA1")).IsResetKeysNull())
         Assert.True(ds.SynchClinic.FindByID(Me.ID("CA")).IsNDTComputerNmNull())
     End Sub
@@ -101,7 +103,7 @@ Public Class SynchAdminConvertorTests
     Public Sub WrittenGroupReadsBackAndGroupWithoutRowKeepsItsChildrenOut()
         Dim ds As SynchAdminDataset = Me.Filled()
         Dim entity As New SynchAdminDatasetEntity()
-        entity.SyncGroupList.Add(New SyncGroup With {.ID = Me.ID("G3"), .FFLocalAgencyID = 3, .Status = "N", .isNew = True})
+        entity.SyncGroupList.Add(New SyncGroup With {.ID = Me.ID("G3"), .FFLocalAgencyID = 3, .Status = "N", .GroupID = 30S, .isNew = True})
         Dim lost As New SyncGroup With {.ID = Me.ID("G4"), .isChanged = True}
         lost.LaptopList.Add(New Laptop With {.ID = Me.ID("L4"), .SG_ID = lost.ID, .isNew = True})
         entity.SyncGroupList.Add(lost)
@@ -112,7 +114,7 @@ Public Class SynchAdminConvertorTests
 
         Assert.Equal(3, groups.Count)
         Assert.Equal("N", groups.Find(Function(g) g.ID = Me.ID("G3")).Status)
-        Assert.Equal(3, groups.Select(Function(g) g.GroupID).Distinct().Count())
+        Assert.Equal(30S, groups.Find(Function(g) g.ID = Me.ID("G3")).GroupID)
         Assert.Equal(3, ds.Laptop.Rows.Count)
     End Sub
 
