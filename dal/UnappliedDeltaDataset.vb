@@ -202,13 +202,25 @@ Public Class UnappliedDeltaDataset
             Return Me.IsNull("Description")
         End Function
 
+        Public Sub SetDescriptionNull()
+            Me("Description") = Convert.DBNull
+        End Sub
+
         Public Function IsFFLocalAgencyIDNull() As Boolean
             Return Me.IsNull("FFLocalAgencyID")
         End Function
 
+        Public Sub SetFFLocalAgencyIDNull()
+            Me("FFLocalAgencyID") = Convert.DBNull
+        End Sub
+
         Public Function IsFFClinicIDNull() As Boolean
             Return Me.IsNull("FFClinicID")
         End Function
+
+        Public Sub SetFFClinicIDNull()
+            Me("FFClinicID") = Convert.DBNull
+        End Sub
 
     End Class
 

@@ -133,6 +133,21 @@ Public Class UnappliedDeltaConvertor
         End If
         ' UpdateDt is copied as sent, not stamped.
         row.UpdateDt = obj.UpdateDt
+        If obj.Description IsNot Nothing Then
+            row.Description = obj.Description
+        Else
+            row.SetDescriptionNull()
+        End If
+        If obj.FFLocalAgencyID.HasValue Then
+            row.FFLocalAgencyID = obj.FFLocalAgencyID
+        Else
+            row.SetFFLocalAgencyIDNull()
+        End If
+        If obj.FFClinicID.HasValue Then
+            row.FFClinicID = obj.FFClinicID
+        Else
+            row.SetFFClinicIDNull()
+        End If
     End Sub
 
     Private Sub DeletetableLaptopDiffgramRow(ByVal LaptopDiffgramList As ServiceList(Of LaptopDiffgram), _

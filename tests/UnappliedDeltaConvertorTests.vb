@@ -32,8 +32,10 @@ Public Class UnappliedDeltaConvertorTests
         kept.isChanged = True
         kept.LS_ID = Guid.Empty
         kept.LaptopMachNm = ""
+        kept.Description = "New"
+        kept.FFClinicID = Nothing
         kept.UpdateDt = New Date(2021, 1, 1)
-        Dim added As New LaptopDiffgram With {.ID = Guid.NewGuid(), .DatasetNm = "N", .Diffgram = New Byte() {9}, .LS_ID = lsID, .isNew = True}
+        Dim added As New LaptopDiffgram With {.ID = Guid.NewGuid(), .DatasetNm = "N", .Diffgram = New Byte() {9}, .LS_ID = lsID, .FFLocalAgencyID = 7S, .isNew = True}
         entity.LaptopDiffgramList.Add(added)
         entity.LaptopDiffgramList.Add(New LaptopDiffgram With {.ID = Guid.NewGuid(), .isChanged = True})
         entity.LaptopDiffgramDeletedList.Add(gone)
@@ -47,10 +49,13 @@ Public Class UnappliedDeltaConvertorTests
         Assert.True(keptRow.IsLaptopMachNmNull())
         Assert.Equal(d, keptRow.InsertDt)
         Assert.Equal(New Date(2021, 1, 1), keptRow.UpdateDt)
+        Assert.Equal("New", keptRow.Description)
+        Assert.True(keptRow.IsFFClinicIDNull())
         Dim addedRow As UnappliedDeltaDataset.LaptopDiffgramRow = ds.LaptopDiffgram.FindByID(added.ID)
         Assert.Equal(DataRowState.Added, addedRow.RowState)
         Assert.Equal(lsID, addedRow.LS_ID)
         Assert.True(addedRow.InsertDt >= before)
+        Assert.Equal(7S, addedRow.FFLocalAgencyID)
         Assert.Equal(DataRowState.Deleted, goneRow.RowState)
     End Sub
 
