@@ -165,7 +165,6 @@ Public Class BroadCastMessageConvertor
     Private Sub LoadBroadcastMessageList(ByVal tableBroadcastMessage As Datasets.BroadcastMessageDataset.BroadcastMessageDataTable)
 
         Dim obj As BroadcastMessage
-        Dim objRow As Datasets.BroadcastMessageDataset.BroadcastMessageRow
         Dim dtrow As Datasets.BroadcastMessageDataset.BroadcastMessageRow
         Dim row As Datasets.BroadcastMessageDataset.BroadcastMessageRow
 
@@ -204,8 +203,6 @@ Public Class BroadCastMessageConvertor
                     End If
 
             End Select
-
-            objRow = tableBroadcastMessage.FindByID(obj.ID)
 
         Next
 

@@ -211,7 +211,6 @@ Public Class CacheConfigConvertor
 
         Dim obj As CacheConfig
         Dim dtrow As Datasets.CacheConfigDataset.CacheConfigRow
-        Dim objRow As Datasets.CacheConfigDataset.CacheConfigRow
         Dim row As Datasets.CacheConfigDataset.CacheConfigRow
 
         ' ** Load updates into the datatable
@@ -247,8 +246,6 @@ Public Class CacheConfigConvertor
                     End If
 
             End Select
-
-            objRow = tableCacheConfig.FindByID(obj.ID)
 
         Next
 

@@ -130,7 +130,6 @@ Public Class ClinicSearchConvertor
 
         Dim ClinicSearchItem As ClinicSearch
         Dim ClinicSearchRow As ClinicSearchResultsDataset.ClinicSearchRow
-        Dim tableRow As ClinicSearchResultsDataset.ClinicSearchRow
 
         For Each ClinicSearchItem In _entity.ClinicSearchList
             ' The first true case wins. An item flagged both new and changed is handled as
@@ -158,7 +157,6 @@ Public Class ClinicSearchConvertor
                         UpdatetableClinicSearchRow(ClinicSearchRow, ClinicSearchItem)
                     End If
             End Select
-            tableRow = tableClinicSearch.FindByID(ClinicSearchItem.ID)
         Next
 
         ' Deletes run after adds and changes, so an ID present in both lists ends up deleted.

@@ -74,7 +74,6 @@ Public Class EBTOnlineFileSequenceConverter
                 'For update
                 Dim key = New System.Data.Entity.Core.EntityKey("WICEntities.EBTOnlineFileSequences", "ID", obj.ID)
                 Dim row = context.EBTOnlineFileSequences.First
-                Dim test = System.Data.Entity.Core.Objects.ObjectContext.GetObjectType(row.GetType)
 
                 ' On success row is replaced with the tracked entity. A changed object with no
                 ' matching row is skipped and nothing is added.

@@ -130,7 +130,7 @@ Public Class ErrorMessageConvertor
 
     Private Sub LoadErrorMessageList(ByVal tableErrorMessage As ErrorMessagesDataset.ErrorMessageDataTable)
         Dim oErrorMessage As ErrorMessage
-        Dim drp, drp1, drp2 As ErrorMessagesDataset.ErrorMessageRow
+        Dim drp1, drp2 As ErrorMessagesDataset.ErrorMessageRow
 
         For Each oErrorMessage In _entity.ErrorMessageList
             ' Select Case True takes the first true case, so an object flagged both new and
@@ -154,7 +154,6 @@ Public Class ErrorMessageConvertor
                         UpdatetableErrorMessageRow(drp2, oErrorMessage)
                     End If
             End Select
-            drp = tableErrorMessage.FindByID(oErrorMessage.ID)
         Next
 
         ' Runs after the adds and updates, so an item present in both lists ends up deleted.

@@ -271,7 +271,6 @@ Public Class FoodRuleConvertor
     ''' </summary>
     Private Sub LoadFoodRuleProdList(ByVal FoodRuleProdList As ServiceList(Of FoodRuleProd), ByVal FoodRuleProdDeletedList As ServiceList(Of FoodRuleProd), ByVal tableFoodRuleProd As FoodRuleProdDataTable)
         Dim m As FoodRuleProd
-        Dim row As FoodRuleProdRow
         Dim rowChanged As FoodRuleProdRow
         Dim rowNew As FoodRuleProdRow
 
@@ -295,8 +294,6 @@ Public Class FoodRuleConvertor
                     End If
 
             End Select
-
-            row = tableFoodRuleProd.FindByID(m.ID)
         Next
         DeletetableFoodRuleProdRow(FoodRuleProdDeletedList, tableFoodRuleProd)
     End Sub
@@ -358,7 +355,6 @@ Public Class FoodRuleConvertor
 
     Private Sub LoadFoodRulePartProfileList(ByVal FoodRulePartProfileList As ServiceList(Of FoodRulePartProfile), ByVal FoodRulePartProfileDeletedList As ServiceList(Of FoodRulePartProfile), ByVal tableFoodRulePartProfile As FoodRulePartProfileDataTable)
         Dim m As FoodRulePartProfile
-        Dim row As FoodRulePartProfileRow
         Dim rowChanged As FoodRulePartProfileRow
         Dim rowNew As FoodRulePartProfileRow
 
@@ -382,8 +378,6 @@ Public Class FoodRuleConvertor
                     End If
 
             End Select
-
-            row = tableFoodRulePartProfile.FindByID(m.ID)
         Next
         DeletetableFoodRulePartProfileRow(FoodRulePartProfileDeletedList, tableFoodRulePartProfile)
     End Sub
@@ -500,7 +494,6 @@ Public Class FoodRuleConvertor
 
     Private Sub LoadParticipantProfileList(ByVal tableParticipantProfile As ParticipantProfileDataTable)
         Dim m As ParticipantProfile
-        Dim row As ParticipantProfileRow
         Dim rowChanged As ParticipantProfileRow
         Dim rowNew As ParticipantProfileRow
 
@@ -522,8 +515,6 @@ Public Class FoodRuleConvertor
                   UpdatetableParticipantProfileRow(rowChanged, m)
                 End If
             End Select
-
-            row = tableParticipantProfile.FindByID(m.ID)
         Next
         ' Profiles are deleted by ID only. FoodRulePartProfile rows that point at them are not
         ' touched in this pass.

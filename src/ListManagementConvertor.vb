@@ -412,7 +412,6 @@ Public Class ListManagementConvertor
     Private Sub LoadCodeForeignLanguageList(ByVal CodeForeignLanguageList As ServiceList(Of CodeForeignLanguage), ByVal CodeForeignLanguageDeletedList As ServiceList(Of CodeForeignLanguage), ByVal tableCodeForeignLanguage As CodeForeignLanguageDataTable)
 
         ' Load the CodeForeignLanguageEntity collection into the CodeForeignLanguageDataTable rows
-        Dim row As CodeForeignLanguageRow
         Dim existing_row As CodeForeignLanguageRow
         For Each obj As CodeForeignLanguage In CodeForeignLanguageList
 
@@ -436,8 +435,6 @@ Public Class ListManagementConvertor
                         UpdatetableCodeForeignLanguageRow(existing_row, obj)
                     End If
             End Select
-
-            row = tableCodeForeignLanguage.FindByID(obj.ID)
         Next
 
         DeletetableCodeForeignLanguageRow(CodeForeignLanguageDeletedList, tableCodeForeignLanguage)

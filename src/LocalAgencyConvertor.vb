@@ -317,7 +317,6 @@ Public Class LocalAgencyConvertor
                         UpdatetableLocalAgencyRow(row, obj)
                     End If
             End Select
-            Dim rowX As LocalAgencies.LocalAgencyRow = tableLocalAgency.FindByID(obj.ID)
         Next
         ' Deletes run after adds and updates, so an item that appears in both lists ends up
         ' deleted.

@@ -112,7 +112,6 @@ Public Class MessageConvertor
     End Sub
 
     Private Sub LoadMessageList(ByVal tableMessage As Messages.MessageDataTable)
-        Dim tableMessageRow As Messages.MessageRow
         Dim newtableMessageRow As Messages.MessageRow
         Dim updatedtableMessageRow As Messages.MessageRow
 
@@ -139,7 +138,6 @@ Public Class MessageConvertor
                         UpdatetableMessageRow(updatedtableMessageRow, obj)
                     End If
             End Select
-            tableMessageRow = tableMessage.FindByID(obj.ID)
         Next
 
         ' Deletes run after inserts, so an ID in both lists ends with its row removed. IDs not

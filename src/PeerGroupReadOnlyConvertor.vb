@@ -184,9 +184,6 @@ Public Class PeerGroupReadOnlyConvertor
                     End If
             End Select
 
-            ' Find row in dataset
-            Dim row As PeerGroupRow = tablePeerGroup.FindByID(obj.ID)
-
         Next ' obj
 
         ' Deletions run after adds and updates, so an ID in both lists ends up deleted.

@@ -528,7 +528,7 @@ Public Class SecurityConvertor
     ''' last, so deletion wins over a pending update.
     ''' </summary>
     Private Sub LoadSecurityUnitPermissionList(ByVal SecurityUnitPermissionList As ServiceList(Of SecurityUnitPermission), ByVal SecurityUnitPermissionDeletedList As ServiceList(Of SecurityUnitPermission), ByVal tableSecurityUnitPermission As SecurityUnitPermissionDataTable)
-        Dim row1, row2, row3 As SecurityUnitPermissionRow
+        Dim row2, row3 As SecurityUnitPermissionRow
         For Each Item As SecurityUnitPermission In SecurityUnitPermissionList
             ' New takes precedence over changed. A new entry whose ID exists updates the
             ' existing row.
@@ -548,7 +548,6 @@ Public Class SecurityConvertor
                         Me.UpdatetableSecurityUnitPermissionRow(row3, Item)
                     End If
             End Select
-            row1 = tableSecurityUnitPermission.FindByID(Item.ID)
         Next
         'process the Parent/Grandparent in the end
         Me.DeletetableSecurityUnitPermissionRow(SecurityUnitPermissionDeletedList, tableSecurityUnitPermission)

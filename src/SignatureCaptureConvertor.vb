@@ -207,7 +207,6 @@ Public Class SignatureCaptureConvertor
                         UpdatetableSignatureImageRow(Row, obj)
                     End If
             End Select
-            Row = tableSignatureImage.FindByID(obj.ID)
         Next
         ' This runs after the adds. An item in both lists is added and then deleted, and deleting
         ' a row still in the Added state removes it from the table.

@@ -395,7 +395,6 @@ Public Class SynchAdminConvertor
                     Dim rowChanged As SynchAdminDataset.LaptopInitializationRow = tableLaptopInitialization.FindByID(objLaptopInitialization.ID)
                     If rowChanged IsNot Nothing Then UpdatetableLaptopInitializationRow(rowChanged, objLaptopInitialization)
             End Select
-            Dim row As SynchAdminDataset.LaptopInitializationRow = tableLaptopInitialization.FindByID(objLaptopInitialization.ID)
         Next
         DeletetableLaptopInitializationRow(LaptopInitializationDeletedList, tableLaptopInitialization)
     End Sub
@@ -519,7 +518,6 @@ Public Class SynchAdminConvertor
                     Dim rowChanged As SynchAdminDataset.SynchClinicRow = tableSynchClinic.FindByID(objSynchClinic.ID)
                     If rowChanged IsNot Nothing Then UpdatetableSynchClinicRow(rowChanged, objSynchClinic)
             End Select
-            Dim row As SynchAdminDataset.SynchClinicRow = tableSynchClinic.FindByID(objSynchClinic.ID)
         Next
         DeletetableSynchClinicRow(SynchClinicDeletedList, tableSynchClinic)
     End Sub

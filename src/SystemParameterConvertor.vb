@@ -205,7 +205,6 @@ Public Class SystemParameterConvertor
                         UpdatetableSystemParameterRow(row, obj)
                     End If
             End Select
-            Dim myrow As SystemParameters.SystemParameterRow = tableSystemParameter.FindByID(obj.ID)
         Next
         ' Deletes run after inserts and updates, so an ID present in both lists ends up
         ' deleted.

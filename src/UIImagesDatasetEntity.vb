@@ -156,7 +156,6 @@ Public Class UIImageConvertor
                         Me.UpdatetableUIOutputImageRow(row, obj)
                     End If
             End Select
-            row = tableUIOutputImage.FindByID(obj.ID)
         Next
 
         Me.DeletetableUIOutputImageRow(_entity.UIOutputImageDeletedList, tableUIOutputImage)

@@ -186,7 +186,6 @@ Public Class UITemplateConvertor
                         Me.UpdatetableUIOutputTemplateRow(row, obj)
                     End If
             End Select
-            row = tableUIOutputTemplate.FindByID(obj.ID)
         Next
 
         Me.DeletetableUIOutputTemplateRow(_entity.UIOutputTemplateDeletedList, tableUIOutputTemplate)

@@ -202,7 +202,6 @@ Public Class UnappliedDeltaConvertor
                         Me.UpdatetableLaptopDiffgramRow(row, obj)
                     End If
             End Select
-            row = tableLaptopDiffgram.FindByID(obj.ID)
         Next obj
         Me.DeletetableLaptopDiffgramRow(Me._entity.LaptopDiffgramDeletedList, tableLaptopDiffgram)
     End Sub

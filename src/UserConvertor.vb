@@ -512,7 +512,7 @@ End Sub
 ''' </summary>
 Private Sub LoadClinicStaffRoleList(ByVal ClinicStaffRoleList As ServiceList(Of ClinicStaffRole), ByVal ClinicStaffRoleDeletedList As ServiceList(Of ClinicStaffRole), ByVal tableClinicStaffRole As UserDataset.ClinicStaffRoleDataTable)
 	Dim obj As ClinicStaffRole
-	Dim row, rowFound, rowChanged As UserDataset.ClinicStaffRoleRow
+	Dim rowFound, rowChanged As UserDataset.ClinicStaffRoleRow
 	
 	For Each obj In ClinicStaffRoleList
 		Select Case obj.isNew
@@ -533,8 +533,6 @@ Private Sub LoadClinicStaffRoleList(ByVal ClinicStaffRoleList As ServiceList(Of 
 				End If
 			End If
 		End Select
-		
-		row = tableClinicStaffRole.FindByID(obj.ID)
 		
 			
 	Next
@@ -879,7 +877,7 @@ End Sub
 ''' </summary>
 Private Sub LoadBFPCDetailList(ByVal BFPCDetailList As ServiceList(Of BFPCDetail), ByVal BFPCDetailDeletedList As ServiceList(Of BFPCDetail), ByVal tableBFPCDetail As UserDataset.BFPCDetailDataTable)
 	Dim obj As BFPCDetail
-	Dim row, rowFound, rowChanged As UserDataset.BFPCDetailRow
+	Dim rowFound, rowChanged As UserDataset.BFPCDetailRow
 	
 	For Each obj In BFPCDetailList
 		Select Case obj.isNew
@@ -900,8 +898,6 @@ Private Sub LoadBFPCDetailList(ByVal BFPCDetailList As ServiceList(Of BFPCDetail
 				End If
 			End If
 		End Select
-		
-		row = tableBFPCDetail.FindByID(obj.ID)
 		
 	Next
 	DeletetableBFPCDetailRow(BFPCDetailDeletedList, tableBFPCDetail)

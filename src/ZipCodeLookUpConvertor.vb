@@ -118,7 +118,6 @@ Public Class ZipCodeLookUpConvertor
     Private Sub LoadZipcodeList(ByVal ZipcodeList As ServiceList(Of Zipcode), _
                                   ByVal ZipcodeDeletedList As ServiceList(Of Zipcode), _
                                   ByVal tableZipcode As Datasets.ZipCodeLookUpDataset.ZipcodeDataTable)
-        Dim rowMaritalswitch As Datasets.ZipCodeLookUpDataset.ZipcodeRow
         Dim rowNew As Datasets.ZipCodeLookUpDataset.ZipcodeRow
         Dim rowChanged As Datasets.ZipCodeLookUpDataset.ZipcodeRow
 
@@ -152,8 +151,6 @@ Public Class ZipCodeLookUpConvertor
 
 
             End Select
-
-            rowMaritalswitch = tableZipcode.FindByID(BusinessObject.ID)
 
         Next
 
