@@ -18,13 +18,11 @@ Public Class SynchLogConvertor
         Entity = New SynchLogResultDatasetEntity
 
         ' fill with data from the dataset
-        Dim tableSynchLogResult As SynchLogResultDataset.SynchLogResultDataTable =
-                CType(thisDataset.SynchLogResult, SynchLogResultDataset.SynchLogResultDataTable)
+        Dim tableSynchLogResult As SynchLogResultDataset.SynchLogResultDataTable = thisDataset.SynchLogResult
         LoadSynchLogResult(tableSynchLogResult)
 
 
-        Dim tableOpenClinic As SynchLogResultDataset.OpenClinicDataTable =
-            CType(thisDataset.OpenClinic, SynchLogResultDataset.OpenClinicDataTable)
+        Dim tableOpenClinic As SynchLogResultDataset.OpenClinicDataTable = thisDataset.OpenClinic
         LoadOpenClinic(tableOpenClinic)
 
 

@@ -14,8 +14,7 @@ Public Class SystemParameterConvertor
 
         ' fill with data from the dataset
 
-        Dim SystemParameterTable As SystemParameters.SystemParameterDataTable = _
-            CType(thisDataset.SystemParameter, SystemParameters.SystemParameterDataTable)
+        Dim SystemParameterTable As SystemParameters.SystemParameterDataTable = thisDataset.SystemParameter
         LoadSystemParameter(SystemParameterTable)
 
 
@@ -31,8 +30,7 @@ Public Class SystemParameterConvertor
     ''' </summary>
     Public Overridable Sub LoadCollectionIntoDataset(ByVal thisDataset As SystemParameters, ByVal entity As SystemParametersEntity)
         Me.Entity = entity
-        Dim theTable As SystemParameters.SystemParameterDataTable = _
-            CType(thisDataset.SystemParameter, SystemParameters.SystemParameterDataTable)
+        Dim theTable As SystemParameters.SystemParameterDataTable = thisDataset.SystemParameter
         LoadSystemParameterList(theTable)
 
     End Sub
