@@ -57,11 +57,9 @@ Public Class ErrorMessageConvertor
             Else
                 oErrorMessage.Resolution = row.Resolution
             End If
-            ' Left without a value, so a null column gives MessageBoxType no value instead of
-            ' zero.
-            Dim MsgBoxType As Long?
+            ' MessageBoxType is a Long?, so a null column gives it no value instead of zero.
             If row.IsMessageBoxTypeNull Then
-                oErrorMessage.MessageBoxType = MsgBoxType
+                oErrorMessage.MessageBoxType = Nothing
             Else
                 oErrorMessage.MessageBoxType = row.MessageBoxType
             End If

@@ -170,25 +170,22 @@ Public Class ForwardFacingIDConvertor
                 entForwardFacingID.LastID = rowForwardFacingID.LastID
             End If
 
-            Dim nullCurrentLimit As Integer? = Nothing
             If rowForwardFacingID.IsCurrentLimitNull Then
-                ' Assigned as an Integer?, so a null column stays null here instead of
+                ' CurrentLimit is an Integer?, so a null column stays null here instead of
                 ' becoming 0.
-                entForwardFacingID.CurrentLimit = nullCurrentLimit
+                entForwardFacingID.CurrentLimit = Nothing
             Else
                 entForwardFacingID.CurrentLimit = rowForwardFacingID.CurrentLimit
             End If
 
-            Dim nullNextStartPoint As Integer? = Nothing
             If rowForwardFacingID.IsNextStartPointNull Then
-                entForwardFacingID.NextStartPoint = nullNextStartPoint
+                entForwardFacingID.NextStartPoint = Nothing
             Else
                 entForwardFacingID.NextStartPoint = rowForwardFacingID.NextStartPoint
             End If
 
-            Dim nullNextLimit As Integer? = Nothing
             If rowForwardFacingID.IsNextLimitNull Then
-                entForwardFacingID.NextLimit = nullNextLimit
+                entForwardFacingID.NextLimit = Nothing
             Else
                 entForwardFacingID.NextLimit = rowForwardFacingID.NextLimit
             End If

@@ -64,8 +64,7 @@ Public Class MessageConvertor
         row.CategoryCd = obj.CategoryCd
         row.HighPriorityIn = obj.HighPriorityIn
         row.PostedDt = obj.PostedDt
-        Dim postedDate As Nullable(Of DateTimeOffset) = obj.ExpirationDt
-        If postedDate.HasValue Then
+        If obj.ExpirationDt.HasValue Then
             row.ExpirationDt = obj.ExpirationDt
         Else
             row.SetExpirationDtNull()

@@ -57,8 +57,6 @@ Public Class UITemplateConvertor
         Dim _rows As DataRowCollection = tableUIOutputTemplate.Rows
         Dim obj As UIOutputTemplate
         Dim row As UITemplatesDataset.UIOutputTemplateRow
-        ' Never assigned, so it stays Nothing and stands for a NULL DisplaySeqNr.
-        Dim nullDisplaySeqNr As Nullable(Of Byte)
 
         For Each row In _rows
             obj = New UIOutputTemplate
@@ -69,7 +67,7 @@ Public Class UITemplateConvertor
             ' A typed row throws when a null column is read through its property, so the null
             ' check has to come first.
             If row.IsDisplaySeqNrNull Then
-                obj.DisplaySeqNr = nullDisplaySeqNr
+                obj.DisplaySeqNr = Nothing
             Else
                 obj.DisplaySeqNr = row.DisplaySeqNr
             End If

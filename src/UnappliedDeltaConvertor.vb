@@ -41,11 +41,6 @@ Public Class UnappliedDeltaConvertor
         Dim _rows As DataRowCollection = tableLaptopDiffgram.Rows
         Dim obj As LaptopDiffgram
         Dim row As UnappliedDeltaDataset.LaptopDiffgramRow
-        ' These holders are never assigned, so each stays Nothing. nullLaptopID serves both
-        ' FFIDGrouping and FFClinicID.
-        Dim nullLaptopID As Nullable(Of Integer)
-        Dim nullprocessedDt As Nullable(Of DateTime)
-        Dim nullagencyID As Nullable(Of Short)
 
         For Each row In _rows
             obj = New LaptopDiffgram
@@ -61,7 +56,7 @@ Public Class UnappliedDeltaConvertor
                 obj.LaptopMachNm = row.LaptopMachNm
             End If
             If row.IsFFIDGroupingNull Then
-                obj.FFIDGrouping = nullLaptopID
+                obj.FFIDGrouping = Nothing
             Else
                 obj.FFIDGrouping = row.FFIDGrouping
             End If
@@ -74,7 +69,7 @@ Public Class UnappliedDeltaConvertor
             End If
             obj.InsertDt = row.InsertDt
             If row.IsProcessedDtNull Then
-                obj.ProcessedDt = nullprocessedDt
+                obj.ProcessedDt = Nothing
             Else
                 obj.ProcessedDt = row.ProcessedDt
             End If
@@ -85,12 +80,12 @@ Public Class UnappliedDeltaConvertor
                 obj.Description = row.Description
             End If
             If row.IsFFLocalAgencyIDNull Then
-                obj.FFLocalAgencyID = nullagencyID
+                obj.FFLocalAgencyID = Nothing
             Else
                 obj.FFLocalAgencyID = row.FFLocalAgencyID
             End If
             If row.IsFFClinicIDNull Then
-                obj.FFClinicID = nullLaptopID
+                obj.FFClinicID = Nothing
             Else
                 obj.FFClinicID = row.FFClinicID
             End If
