@@ -9,9 +9,9 @@ Public Class LoginDataset
         Me.DataSetName = "LoginDataset"
         Me.Tables.Add(New StaffClinicsDataTable())
         Me.Tables.Add(New StaffRolesDataTable())
-        Me.Tables.Add(New StaffRoleUNitPermissionsDataTable())
+        Me.Tables.Add(New StaffRoleUnitPermissionsDataTable())
         Me.Relations.Add("StaffClinics_StaffRoles", Me.StaffClinics.Columns("ID"), Me.StaffRoles.Columns("ClnStfp_ID"))
-        Me.Relations.Add("StaffRoles_StaffRoleUNitPermissions", Me.StaffRoles.Columns("Role_ID"), Me.StaffRoleUNitPermissions.Columns("Role_ID"), createConstraints:=False)
+        Me.Relations.Add("StaffRoles_StaffRoleUnitPermissions", Me.StaffRoles.Columns("Role_ID"), Me.StaffRoleUnitPermissions.Columns("Role_ID"), createConstraints:=False)
     End Sub
 
     Public ReadOnly Property StaffClinics() As StaffClinicsDataTable
@@ -26,9 +26,9 @@ Public Class LoginDataset
         End Get
     End Property
 
-    Public ReadOnly Property StaffRoleUNitPermissions() As StaffRoleUNitPermissionsDataTable
+    Public ReadOnly Property StaffRoleUnitPermissions() As StaffRoleUnitPermissionsDataTable
         Get
-            Return CType(Me.Tables("StaffRoleUNitPermissions"), StaffRoleUNitPermissionsDataTable)
+            Return CType(Me.Tables("StaffRoleUnitPermissions"), StaffRoleUnitPermissionsDataTable)
         End Get
     End Property
 
@@ -204,17 +204,17 @@ Public Class LoginDataset
             End Set
         End Property
 
-        Public Function GetStaffRoleUnitPermissionsRows() As StaffRoleUNitPermissionsRow()
-            Return CType(Me.GetChildRows("StaffRoles_StaffRoleUNitPermissions"), StaffRoleUNitPermissionsRow())
+        Public Function GetStaffRoleUnitPermissionsRows() As StaffRoleUnitPermissionsRow()
+            Return CType(Me.GetChildRows("StaffRoles_StaffRoleUnitPermissions"), StaffRoleUnitPermissionsRow())
         End Function
 
     End Class
 
-    Public Class StaffRoleUNitPermissionsDataTable
-        Inherits TypedTable(Of StaffRoleUNitPermissionsRow)
+    Public Class StaffRoleUnitPermissionsDataTable
+        Inherits TypedTable(Of StaffRoleUnitPermissionsRow)
 
         Public Sub New()
-            MyBase.New("StaffRoleUNitPermissions", _
+            MyBase.New("StaffRoleUnitPermissions", _
                 "ID", GetType(Guid), _
                 "Unit_ID", GetType(Guid), _
                 "Role_ID", GetType(Guid), _
@@ -251,7 +251,7 @@ Public Class LoginDataset
 
     End Class
 
-    Public Class StaffRoleUNitPermissionsRow
+    Public Class StaffRoleUnitPermissionsRow
         Inherits DataRow
 
         Friend Sub New(ByVal builder As DataRowBuilder)

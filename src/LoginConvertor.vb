@@ -86,8 +86,8 @@ Public Class LoginConvertor
     ''' Unit and role IDs map to Guid.Empty when null, not to Nothing. Callers must test for
     ''' Guid.Empty to find a permission with no unit or role.
     ''' </summary>
-    Private Sub LoadStaffRoleUnitPermissions(ByVal rows As LoginDataset.StaffRoleUNitPermissionsRow(), ByVal StaffRoleUnitPermissionsList As ServiceList(Of StaffRoleUnitPermissions))
-        For Each row As LoginDataset.StaffRoleUNitPermissionsRow In rows
+    Private Sub LoadStaffRoleUnitPermissions(ByVal rows As LoginDataset.StaffRoleUnitPermissionsRow(), ByVal StaffRoleUnitPermissionsList As ServiceList(Of StaffRoleUnitPermissions))
+        For Each row As LoginDataset.StaffRoleUnitPermissionsRow In rows
             Dim item As New StaffRoleUnitPermissions
             item.ID = row.ID()
             If (row.IsUnit_IDNull()) Then

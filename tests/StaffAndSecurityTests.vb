@@ -134,8 +134,8 @@ Public Class StaffAndSecurityTests
         ds.StaffRoles.Rows.Add(north, Guid.NewGuid(), clerk, "Clerk")
         ds.StaffRoles.Rows.Add(south, Guid.NewGuid(), clerk, "Clerk")
         ds.StaffRoles.Rows.Add(south, Guid.NewGuid(), admin, "Admin")
-        ds.StaffRoleUNitPermissions.Rows.Add(Guid.NewGuid(), Nothing, clerk, "Intake", "SA", True, False, True, Nothing, False)
-        ds.StaffRoleUNitPermissions.Rows.Add(Guid.NewGuid(), unit, admin, "Setup", "SA", False, True, False, True, Nothing, Nothing, True)
+        ds.StaffRoleUnitPermissions.Rows.Add(Guid.NewGuid(), Nothing, clerk, "Intake", "SA", True, False, True, Nothing, False)
+        ds.StaffRoleUnitPermissions.Rows.Add(Guid.NewGuid(), unit, admin, "Setup", "SA", False, True, False, True, Nothing, Nothing, True)
         ds.AcceptChanges()
         Dim convertor As New LoginConvertor()
 
