@@ -76,15 +76,11 @@ Public Class EBTMessageLogReadOnlyConvertor
         obj.DispositionCd = entity.DispositionCd
         obj.EMLR_ID = entity.EMLR_ID
 
-        Dim eblLogResCol = New Dictionary(Of System.Guid, System.Data.Entity.Core.Objects.DataClasses.EntityCollection(Of Datasets.EBTMessageLogResponseEntity))
-        If Not eblLogResCol.ContainsKey(entity.ID) Then
-            ' This is a query against logCollection, so it runs once for each view row.
-            Dim theEntity = (From theEML In logCollection Where theEML.ID = obj.ID).FirstOrDefault
-            eblLogResCol.Add(entity.ID, theEntity.EBTMessageLogResponses)
-        End If
+        ' This is a query against logCollection, so it runs once for each view row.
+        Dim theEntity = (From theEML In logCollection Where theEML.ID = obj.ID).FirstOrDefault
 
         ' Responses are appended to the list that the new object already holds.
-        LoadEBTMessageLogResponse(eblLogResCol(entity.ID), obj.EBTMessageLogResponseList)
+        LoadEBTMessageLogResponse(theEntity.EBTMessageLogResponses, obj.EBTMessageLogResponseList)
         Return obj
     End Function
 
