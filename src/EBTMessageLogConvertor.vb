@@ -48,58 +48,58 @@ Public Class EBTMessageLogConvertor
 
     Private Function CopyEBTMessageLog(ByVal entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogEntity) As EBTMessageLog
 
-        Dim object1 As New EBTMessageLog
+        Dim obj As New EBTMessageLog
 
-        object1.ID = entity.ID
+        obj.ID = entity.ID
 
-        object1.Incf_ID = entity.Incf_ID
-        object1.EBTMessageTypeCd = entity.EBTMessageTypeCd
-        object1.EBTMessageDt = entity.EBTMessageDt
-        object1.EBTMessageContentsXML = entity.EBTMessageContentsXML
-        object1.InsertStfpID = entity.InsertStfpID
-        object1.InsertDt = entity.InsertDt
+        obj.Incf_ID = entity.Incf_ID
+        obj.EBTMessageTypeCd = entity.EBTMessageTypeCd
+        obj.EBTMessageDt = entity.EBTMessageDt
+        obj.EBTMessageContentsXML = entity.EBTMessageContentsXML
+        obj.InsertStfpID = entity.InsertStfpID
+        obj.InsertDt = entity.InsertDt
 
         ' Responses come only through the navigation collection. When it holds none, the log
         ' keeps its initialized empty list.
         If entity.EBTMessageLogResponses.Count > 0 Then
-            LoadEBTMessageLogResponse(entity.EBTMessageLogResponses, object1.EBTMessageLogResponseList)
+            LoadEBTMessageLogResponse(entity.EBTMessageLogResponses, obj.EBTMessageLogResponseList)
         End If
 
-        Return object1
+        Return obj
 
     End Function
 
     Private Sub LoadEBTMessageLogResponse(ByVal entityCollection As System.Data.Entity.Core.Objects.DataClasses.EntityCollection(Of TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity), _
                                           ByVal EBTMessageLogResponseList As ServiceList(Of EBTMessageLogResponse))
 
-        Dim EBTMessageLogResponseListt As IEnumerable(Of EBTMessageLogResponse) = From d In entityCollection _
+        Dim responses As IEnumerable(Of EBTMessageLogResponse) = From d In entityCollection _
                                              Select CopyEbtMessageLogResponse(d)
 
-        EBTMessageLogResponseList.AddRange(EBTMessageLogResponseListt)
+        EBTMessageLogResponseList.AddRange(responses)
 
     End Sub
 
     Private Function CopyEbtMessageLogResponse(ByVal entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity) As EBTMessageLogResponse
 
-        Dim object1 As New EBTMessageLogResponse
+        Dim obj As New EBTMessageLogResponse
 
-        object1.ID = entity.ID
+        obj.ID = entity.ID
 
-        object1.EBTML_ID = entity.EBTML_ID
-        object1.ResendDt = entity.ResendDt
-        object1.DispositionDt = entity.DispositionDt
-        object1.DispositionCd = entity.DispositionCd
+        obj.EBTML_ID = entity.EBTML_ID
+        obj.ResendDt = entity.ResendDt
+        obj.DispositionDt = entity.DispositionDt
+        obj.DispositionCd = entity.DispositionCd
         ' A blank or whitespace code is read as an empty string, never Nothing. Example: "   "
         ' becomes "".
         If String.IsNullOrWhiteSpace(entity.EBTHostReturnCd) Then
-            object1.EBTHostReturnCd = String.Empty
+            obj.EBTHostReturnCd = String.Empty
         Else
-            object1.EBTHostReturnCd = entity.EBTHostReturnCd
+            obj.EBTHostReturnCd = entity.EBTHostReturnCd
         End If
-        object1.InsertStfpID = entity.InsertStfpID
-        object1.InsertDt = entity.InsertDt
+        obj.InsertStfpID = entity.InsertStfpID
+        obj.InsertDt = entity.InsertDt
 
-        Return object1
+        Return obj
 
     End Function
 
@@ -134,13 +134,13 @@ Public Class EBTMessageLogConvertor
     Private Sub UpdateEBTMessageLogList(ByVal context As TALMEBEX.Services.SystemAdministration.Datasets.WICEntities)
         ' Only stages changes in the context. This method never calls SaveChanges, so
         ' persisting is left to the caller.
-        For Each object1 As EBTMessageLog In _entity.EBTMessageLogList
+        For Each obj As EBTMessageLog In _entity.EBTMessageLogList
 
             ' Select Case True takes the first true case, so an item flagged both new and
             ' changed is handled as new. Responses are processed for every log, whatever its
             ' flags.
             Select Case True
-                Case object1.isNew
+                Case obj.isNew
 
                     Dim entityKey As EntityKey = Nothing
 
@@ -148,24 +148,24 @@ Public Class EBTMessageLogConvertor
 
                     ' The set name and key property must match the model's container, set and
                     ' key names.
-                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogEntities", "ID", object1.ID)
+                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogEntities", "ID", obj.ID)
 
                     ' TryGetObjectByKey looks in the context and then the store. A "new" item
                     ' whose ID already exists is therefore updated, not inserted twice.
                     If context.TryGetObjectByKey(entityKey, entity) Then
 
-                        UpdateEBTMessageLog(entity, object1)
+                        UpdateEBTMessageLog(entity, obj)
 
                     Else
                         ' Insert keeps the caller's InsertDt. Only the existing-row path for a
                         ' new item restamps it with UtcNow.
-                        entity = TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogEntity.CreateEBTMessageLogEntity(object1.ID, _
-                           object1.Incf_ID, _
-                           object1.EBTMessageTypeCd, _
-                           object1.EBTMessageDt, _
-                           object1.EBTMessageContentsXML, _
-                           object1.InsertStfpID, _
-                           object1.InsertDt)
+                        entity = TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogEntity.CreateEBTMessageLogEntity(obj.ID, _
+                           obj.Incf_ID, _
+                           obj.EBTMessageTypeCd, _
+                           obj.EBTMessageDt, _
+                           obj.EBTMessageContentsXML, _
+                           obj.InsertStfpID, _
+                           obj.InsertDt)
 
 
                         context.EBTMessageLogEntities.AddObject(entity)
@@ -173,23 +173,23 @@ Public Class EBTMessageLogConvertor
                     End If
 
                 ' A changed item whose row no longer exists is skipped and is not inserted.
-                Case object1.isChanged
+                Case obj.isChanged
 
                     Dim entityKey As EntityKey = Nothing
 
                     Dim entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogEntity = Nothing
 
-                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogEntities", "ID", object1.ID)
+                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogEntities", "ID", obj.ID)
 
                     If context.TryGetObjectByKey(entityKey, entity) Then
 
-                        UpdateEBTMessageLog(entity, object1)
+                        UpdateEBTMessageLog(entity, obj)
 
                     End If
 
             End Select
             'Update Child(ren)
-            UpdateEBTMessageLogResponseList(object1.EBTMessageLogResponseList, object1.EBTMessageLogResponseDeletedList, context)
+            UpdateEBTMessageLogResponseList(obj.EBTMessageLogResponseList, obj.EBTMessageLogResponseDeletedList, context)
 
         Next
 
@@ -220,12 +220,12 @@ Public Class EBTMessageLogConvertor
     ''' </summary>
     Private Sub DeleteEBTMessageLog(ByVal EBTMessageLogList As ServiceList(Of EBTMessageLog), ByVal context As TALMEBEX.Services.SystemAdministration.Datasets.WICEntities)
 
-        For Each object1 As EBTMessageLog In EBTMessageLogList
+        For Each obj As EBTMessageLog In EBTMessageLogList
 
             Dim entityKey As EntityKey = Nothing
             Dim entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogEntity = Nothing
 
-            entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogEntities", "ID", object1.ID)
+            entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogEntities", "ID", obj.ID)
 
             If context.TryGetObjectByKey(entityKey, entity) Then
                 context.DeleteObject(entity)
@@ -236,55 +236,55 @@ Public Class EBTMessageLogConvertor
 
     Private Sub UpdateEBTMessageLogResponseList(ByVal EBTMessageLogResponseList As ServiceList(Of EBTMessageLogResponse), ByVal EBTMessageLogResponseDeletedList As ServiceList(Of EBTMessageLogResponse), ByVal context As TALMEBEX.Services.SystemAdministration.Datasets.WICEntities)
 
-        For Each object1 As EBTMessageLogResponse In EBTMessageLogResponseList
+        For Each obj As EBTMessageLogResponse In EBTMessageLogResponseList
 
             Select Case True
 
-                Case object1.isNew
+                Case obj.isNew
 
                     Dim entityKey As EntityKey = Nothing
 
                     Dim entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity = Nothing
 
-                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", object1.ID)
+                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", obj.ID)
 
                     If context.TryGetObjectByKey(entityKey, entity) Then
 
-                        UpdateEBTMessageLogResponse(entity, object1)
+                        UpdateEBTMessageLogResponse(entity, obj)
 
                     Else
 
                         ' A new response is always stamped with UtcNow, whatever InsertDt it
                         ' carries.
-                        entity = TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity.CreateEBTMessageLogResponseEntity(object1.ID, _
-                           object1.EBTML_ID, _
-                           object1.DispositionDt, _
-                           object1.DispositionCd, _
-                           object1.InsertStfpID, _
+                        entity = TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity.CreateEBTMessageLogResponseEntity(obj.ID, _
+                           obj.EBTML_ID, _
+                           obj.DispositionDt, _
+                           obj.DispositionCd, _
+                           obj.InsertStfpID, _
                            DateTime.UtcNow)
 
                         ' Set separately because the factory does not take these values. The
                         ' code is copied unchanged, so an empty code is stored as empty on
                         ' insert.
-                        entity.EBTHostReturnCd = object1.EBTHostReturnCd
+                        entity.EBTHostReturnCd = obj.EBTHostReturnCd
 
-                        entity.ResendDt = object1.ResendDt
+                        entity.ResendDt = obj.ResendDt
 
                         context.EBTMessageLogResponseEntities.AddObject(entity)
 
                     End If
 
-                Case object1.isChanged
+                Case obj.isChanged
 
                     Dim entityKey As EntityKey = Nothing
 
                     Dim entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity = Nothing
 
-                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", object1.ID)
+                    entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", obj.ID)
 
                     If context.TryGetObjectByKey(entityKey, entity) Then
 
-                        UpdateEBTMessageLogResponse(entity, object1)
+                        UpdateEBTMessageLogResponse(entity, obj)
 
                     End If
 
@@ -328,13 +328,13 @@ Public Class EBTMessageLogConvertor
     ''' </summary>
     Private Sub DeleteEBTMessageLogResponse(ByVal EBTMessageLogResponseList As ServiceList(Of EBTMessageLogResponse), ByVal context As TALMEBEX.Services.SystemAdministration.Datasets.WICEntities)
 
-        For Each object1 As EBTMessageLogResponse In EBTMessageLogResponseList
+        For Each obj As EBTMessageLogResponse In EBTMessageLogResponseList
 
             Dim entityKey As EntityKey = Nothing
 
             Dim entity As TALMEBEX.Services.SystemAdministration.Datasets.EBTMessageLogResponseEntity = Nothing
 
-            entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", object1.ID)
+            entityKey = New System.Data.Entity.Core.EntityKey("WICEntities.EBTMessageLogResponseEntities", "ID", obj.ID)
 
             If context.TryGetObjectByKey(entityKey, entity) Then
                 context.DeleteObject(entity)

@@ -128,7 +128,7 @@ Public Class ErrorMessageConvertor
 
     Private Sub LoadErrorMessageList(ByVal tableErrorMessage As ErrorMessagesDataset.ErrorMessageDataTable)
         Dim oErrorMessage As ErrorMessage
-        Dim drp1, drp2 As ErrorMessagesDataset.ErrorMessageRow
+        Dim rowNew, rowChanged As ErrorMessagesDataset.ErrorMessageRow
 
         For Each oErrorMessage In _entity.ErrorMessageList
             ' Select Case True takes the first true case, so an object flagged both new and
@@ -137,19 +137,19 @@ Public Class ErrorMessageConvertor
                 Case oErrorMessage.isNew
                     ' A new object whose ID already has a row updates that row instead of
                     ' adding a second one, which the ID key would reject.
-                    drp1 = tableErrorMessage.FindByID(oErrorMessage.ID)
-                    If drp1 Is Nothing Then
-                        drp1 = tableErrorMessage.NewRow()
-                        UpdatetableErrorMessageRow(drp1, oErrorMessage)
-                        tableErrorMessage.AddErrorMessageRow(drp1)
+                    rowNew = tableErrorMessage.FindByID(oErrorMessage.ID)
+                    If rowNew Is Nothing Then
+                        rowNew = tableErrorMessage.NewRow()
+                        UpdatetableErrorMessageRow(rowNew, oErrorMessage)
+                        tableErrorMessage.AddErrorMessageRow(rowNew)
                     Else
-                        UpdatetableErrorMessageRow(drp1, oErrorMessage)
+                        UpdatetableErrorMessageRow(rowNew, oErrorMessage)
                     End If
                 Case oErrorMessage.isChanged
                     ' A changed object with no matching row is skipped without error.
-                    drp2 = tableErrorMessage.FindByID(oErrorMessage.ID)
-                    If drp2 IsNot Nothing Then
-                        UpdatetableErrorMessageRow(drp2, oErrorMessage)
+                    rowChanged = tableErrorMessage.FindByID(oErrorMessage.ID)
+                    If rowChanged IsNot Nothing Then
+                        UpdatetableErrorMessageRow(rowChanged, oErrorMessage)
                     End If
             End Select
         Next

@@ -141,41 +141,41 @@ Public Class SecurityConvertor
     ''' run last, so a role in both lists ends up deleted.
     ''' </summary>
     Private Sub LoadSecurityRoleList(ByVal tableSecurityRole As SecurityRoleDataTable)
-        Dim row1, row2, row3 As SecurityRoleRow
-        Dim table2 As SecurityUnitPermissionDataTable
+        Dim row, rowNew, rowChanged As SecurityRoleRow
+        Dim tableSecurityUnitPermission As SecurityUnitPermissionDataTable
         For Each Item As SecurityRole In Me._entity.SecurityRoleList
             ' The first true case wins, so an entity flagged both new and changed is handled
             ' as new.
             Select Case True
                 Case Item.isNew
-                    row2 = tableSecurityRole.FindByID(Item.ID)
+                    rowNew = tableSecurityRole.FindByID(Item.ID)
                     ' A new entity whose ID is already in the table updates that row. Adding
                     ' it again would break the table's primary key.
-                    If row2 Is Nothing Then
+                    If rowNew Is Nothing Then
                         ' All columns are filled before the row is added, so constraints are
                         ' checked against complete values.
-                        row2 = tableSecurityRole.NewRow()
-                        Me.UpdatetableSecurityRoleRow(row2, Item)
-                        tableSecurityRole.AddSecurityRoleRow(row2)
+                        rowNew = tableSecurityRole.NewRow()
+                        Me.UpdatetableSecurityRoleRow(rowNew, Item)
+                        tableSecurityRole.AddSecurityRoleRow(rowNew)
                     Else
-                        Me.UpdatetableSecurityRoleRow(row2, Item)
+                        Me.UpdatetableSecurityRoleRow(rowNew, Item)
                     End If
                 Case Item.isChanged
-                    row3 = tableSecurityRole.FindByID(Item.ID)
+                    rowChanged = tableSecurityRole.FindByID(Item.ID)
                     ' A changed entity with no matching row is ignored, not inserted.
-                    If row3 IsNot Nothing Then
-                        Me.UpdatetableSecurityRoleRow(row3, Item)
+                    If rowChanged IsNot Nothing Then
+                        Me.UpdatetableSecurityRoleRow(rowChanged, Item)
                     End If
             End Select
             ' Looked up again after the insert, so newly added roles also reach this step.
             ' Roles that are neither new nor changed still get their permission changes saved.
-            row1 = tableSecurityRole.FindByID(Item.ID)
-            If row1 IsNot Nothing Then
+            row = tableSecurityRole.FindByID(Item.ID)
+            If row IsNot Nothing Then
                 ' The table must belong to a SecurityDataset. Otherwise the cast gives Nothing
                 ' and the next line throws.
-                table2 = CType(tableSecurityRole.DataSet, Datasets.SecurityDataset).SecurityUnitPermission
+                tableSecurityUnitPermission = CType(tableSecurityRole.DataSet, Datasets.SecurityDataset).SecurityUnitPermission
                 'expand UnitPermissionList... 
-                Me.LoadSecurityUnitPermissionList(Item.SecurityUnitPermissionList, Item.SecurityUnitPermissionDeletedList, table2)
+                Me.LoadSecurityUnitPermissionList(Item.SecurityUnitPermissionList, Item.SecurityUnitPermissionDeletedList, tableSecurityUnitPermission)
             End If
         Next
         'process the _parent in the end
@@ -528,24 +528,24 @@ Public Class SecurityConvertor
     ''' last, so deletion wins over a pending update.
     ''' </summary>
     Private Sub LoadSecurityUnitPermissionList(ByVal SecurityUnitPermissionList As ServiceList(Of SecurityUnitPermission), ByVal SecurityUnitPermissionDeletedList As ServiceList(Of SecurityUnitPermission), ByVal tableSecurityUnitPermission As SecurityUnitPermissionDataTable)
-        Dim row2, row3 As SecurityUnitPermissionRow
+        Dim rowNew, rowChanged As SecurityUnitPermissionRow
         For Each Item As SecurityUnitPermission In SecurityUnitPermissionList
             ' New takes precedence over changed. A new entry whose ID exists updates the
             ' existing row.
             Select Case True
                 Case Item.isNew
-                    row2 = tableSecurityUnitPermission.FindByID(Item.ID)
-                    If row2 Is Nothing Then
-                        row2 = tableSecurityUnitPermission.NewRow()
-                        Me.UpdatetableSecurityUnitPermissionRow(row2, Item)
-                        tableSecurityUnitPermission.AddSecurityUnitPermissionRow(row2)
+                    rowNew = tableSecurityUnitPermission.FindByID(Item.ID)
+                    If rowNew Is Nothing Then
+                        rowNew = tableSecurityUnitPermission.NewRow()
+                        Me.UpdatetableSecurityUnitPermissionRow(rowNew, Item)
+                        tableSecurityUnitPermission.AddSecurityUnitPermissionRow(rowNew)
                     Else
-                        Me.UpdatetableSecurityUnitPermissionRow(row2, Item)
+                        Me.UpdatetableSecurityUnitPermissionRow(rowNew, Item)
                     End If
                 Case Item.isChanged
-                    row3 = tableSecurityUnitPermission.FindByID(Item.ID)
-                    If row3 IsNot Nothing Then
-                        Me.UpdatetableSecurityUnitPermissionRow(row3, Item)
+                    rowChanged = tableSecurityUnitPermission.FindByID(Item.ID)
+                    If rowChanged IsNot Nothing Then
+                        Me.UpdatetableSecurityUnitPermissionRow(rowChanged, Item)
                     End If
             End Select
         Next

@@ -171,8 +171,8 @@ Public Class SignatureCaptureConvertor
     ''' IDs that have no row in the table are skipped without error.
     ''' </summary>
     Private Sub DeletetableSignatureImageRow(ByVal SignatureImageList As ServiceList(Of SignatureImage), ByVal tableSignatureImage As SignatureCaptureDataSet.SignatureImageDataTable)
-        For Each entity As SignatureImage In SignatureImageList
-            Dim Row As SignatureCaptureDataSet.SignatureImageRow = tableSignatureImage.FindByID(entity.ID)
+        For Each obj As SignatureImage In SignatureImageList
+            Dim Row As SignatureCaptureDataSet.SignatureImageRow = tableSignatureImage.FindByID(obj.ID)
             If Row IsNot Nothing Then
                 Row.Delete()
             End If

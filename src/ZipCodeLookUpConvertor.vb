@@ -35,15 +35,15 @@ Public Class ZipCodeLookUpConvertor
     Private Sub LoadCounty(ByVal tableCounty As Datasets.ZipCodeLookUpDataset.CountyDataTable)
 
         For Each row As Datasets.ZipCodeLookUpDataset.CountyRow In tableCounty.Rows
-            Dim _Countypost As New County
+            Dim _County As New County
 
-            _Countypost.ID = row.ID
-            _Countypost.CountyName = row.CountyName
-            _Countypost.County_Post_Num = row.County_Post_Num
+            _County.ID = row.ID
+            _County.CountyName = row.CountyName
+            _County.County_Post_Num = row.County_Post_Num
 
             ' Zip codes are nested under their own county rather than kept in a flat list.
-            LoadZipcode(row.GetZipcodeRows, _Countypost.ZipcodeList)
-            Entity.CountyList.Add(_Countypost)
+            LoadZipcode(row.GetZipcodeRows, _County.ZipcodeList)
+            Entity.CountyList.Add(_County)
         Next
 
     End Sub
